@@ -121,6 +121,9 @@ Namespace MyTypes
         Public Sub BringToFront()
         End Sub
     End Class
+End Namespace
+
+Namespace Computer
 
     ''' <summary>A helper object of the helper-objects window (screen, files, system, …).</summary>
     Public Class PoleznieObj
