@@ -6,7 +6,7 @@ Namespace peremens
     ''' </summary>
     Public Module RunProj
         Public isINITIALIZATED As Boolean
-        Public pPath As String = Application.StartupPath
+        Public pPath As String
         Public iPathShort, iPath As String
         Public f() As Forms
         Public proj As New Project
