@@ -20,6 +20,20 @@ Namespace peremens
             Return all.ToArray()
         End Function
 
+        ''' <summary>Registers an object as Initial does, one path for all: its record knows the program,
+        ''' the object, its field's name and its window (a window is its own, and goes into f); the
+        ''' window's MyObjs lists it.</summary>
+        Public Sub Register(obj As Object, record As MyObject, vbName As String, Optional form As Forms = Nothing)
+            obj.MyObj = record
+            record.proj = proj
+            record.obj = obj
+            record.VBname = vbName
+            record.MyForm = If(form, record)
+            If form Is Nothing Then ReDims(f, 0, 0) : f(f.Length - 1) = record
+            ReDimsO(record.MyForm.MyObjs, 0, 0)
+            record.MyForm.MyObjs(record.MyForm.MyObjs.Length - 1) = record
+        End Sub
+
         ''' <summary>"Окно1.Надпись2": the object named Надпись2 on the window named Окно1.</summary>
         Public Function GetObjFromUniqName(uniqName As String) As MyObject
             Dim parts = uniqName.Split("."c)

@@ -117,6 +117,21 @@ Namespace MyTypes
             RaiseEvent Created(Me, EventArgs.Empty)
         End Sub
 
+        ''' <summary>An item whose text is "-" is a separator: a line that can't be clicked.</summary>
+        Protected Overrides Sub OnPaint(e As PaintEventArgs)
+            If Text <> "-" Then MyBase.OnPaint(e) : Return
+            e.Graphics.DrawLine(SystemPens.ControlDark, 28, Height \ 2, Width - 4, Height \ 2)
+        End Sub
+
+        Protected Overrides Sub OnClick(e As EventArgs)
+            If Text <> "-" Then MyBase.OnClick(e)
+        End Sub
+
+        Public Overrides Function GetPreferredSize(constrainingSize As Size) As Size
+            Dim size = MyBase.GetPreferredSize(constrainingSize)
+            Return If(Text = "-", New Size(size.Width, 7), size)
+        End Function
+
         ''' <summary>An item is drawn by its bar, in the bar's order: it has no z-order to change.</summary>
         Public Sub BringToFront()
         End Sub

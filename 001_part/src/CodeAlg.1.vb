@@ -37,13 +37,13 @@ Partial Module CodeAlg
         If isINITIALIZATED Then Exit Sub
         Dim ps As New PropertysSobyt(Окно10ПунктДублировать0.MyObj, e, , "Клик")
         ' These menu items act on the table named by the menu's OwnerObject, not on a fixed table.
-        GetObjFromUniqName("Окно1." & GetObjFromUniqName("Окно1.МенюТаблиц").props.OwnerObject).Props.Rowsaddcopies(GetObjFromUniqName("Окно1." & GetObjFromUniqName("Окно1.МенюТаблиц").Props.props.OwnerObject).Props.Selectedrows, GetObjFromUniqName("Окно1." & GetObjFromUniqName("Окно1.МенюТаблиц").Props.props.OwnerObject).Props.Selectedrowscount)
+        GetObjFromUniqName("Окно1." & GetObjFromUniqName("Окно1.МенюТаблиц").props.OwnerObject).Props.Rowsaddcopies(GetObjFromUniqName("Окно1." & GetObjFromUniqName("Окно1.МенюТаблиц").Props.OwnerObject).Props.Selectedrows, GetObjFromUniqName("Окно1." & GetObjFromUniqName("Окно1.МенюТаблиц").Props.OwnerObject).Props.Selectedrowscount)
         ps.Zavershit()
     End Sub
     Public Sub Окно10ПунктУдалить0_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Окно10ПунктУдалить0.Click
         If isINITIALIZATED Then Exit Sub
         Dim ps As New PropertysSobyt(Окно10ПунктУдалить0.MyObj, e, , "Клик")
-        GetObjFromUniqName("Окно1." & GetObjFromUniqName("Окно1.МенюТаблиц").props.OwnerObject).Props.Rowsremove(GetObjFromUniqName("Окно1." & GetObjFromUniqName("Окно1.МенюТаблиц").Props.props.OwnerObject).Props.Selectedrows)
+        GetObjFromUniqName("Окно1." & GetObjFromUniqName("Окно1.МенюТаблиц").props.OwnerObject).Props.Rowsremove(GetObjFromUniqName("Окно1." & GetObjFromUniqName("Окно1.МенюТаблиц").Props.OwnerObject).Props.Selectedrows)
         ps.Zavershit()
     End Sub
     Public Sub Окно10ПунктВыделитьВсе0_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Окно10ПунктВыделитьВсе0.Click
