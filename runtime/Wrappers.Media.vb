@@ -43,8 +43,4 @@ Namespace MyTypes
             End Set
         End Property
     End Class
-
-    ''' <summary>A memory: a value the program keeps between events.</summary>
-    Public Class runM
-    End Class
 End Namespace
