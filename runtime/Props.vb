@@ -89,6 +89,8 @@ Namespace peremens
             End Get
             Set(value As String)
                 o.Text = value
+                ' A log (a text box of many lines) shows its last line.
+                If TypeOf o Is TextBox AndAlso o.Multiline Then o.Select(value.Length, 0) : o.ScrollToCaret()
             End Set
         End Property
 
