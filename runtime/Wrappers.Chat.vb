@@ -90,6 +90,7 @@ Namespace MyTypes
         ''' <summary>A line from the other end: N a client's name, L the names of all, T a text, F a
         ''' file (its name and its bytes in base64).</summary>
         Private Sub Arrived(w As Winsock, line As String)
+            If Not Server AndAlso w IsNot Conn Then Return ' from a connection this client has left
             Dim rest = line.Substring(2)
             Select Case line(0)
                 Case "N"c

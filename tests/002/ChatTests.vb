@@ -161,7 +161,11 @@ Public Class ChatTests
     <Fact>
     Public Sub ConnectingWhereNothingListens_IsToldInTheInputLine_AndTheWindowStaysUsable()
         Dim lines = Log(3)
-        Join(3, "Жора", FreePort())
+        ' A port this test holds without listening: nothing can listen there.
+        Using nobody As New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
+            nobody.Bind(New IPEndPoint(IPAddress.Loopback, 0))
+            Join(3, "Жора", DirectCast(nobody.LocalEndPoint, IPEndPoint).Port)
+        End Using
         Assert.StartsWith("Нет связи", Input(3))
         Say(3, "в пустоту")
         Assert.Equal(lines, Log(3))
@@ -178,7 +182,7 @@ Public Class ChatTests
             Assert.Equal("A", Received(2, "вне.txt"))
         End Using
         Assert.False(IO.File.Exists(Path.Combine(UI.Folder, "вне.txt")))
-        Assert.True(UI.WaitFor(Function() Not Names(1).Contains("Чужой")))
+        Assert.True(UI.WaitFor(Function() {1, 2, 3, 4}.All(Function(n) Not Names(n).Contains("Чужой"))))
     End Sub
 
     <Fact>
