@@ -90,7 +90,7 @@ Namespace peremens
             Set(value As String)
                 o.Text = value
                 ' A log (a text box of many lines) shows its last line.
-                If TypeOf o Is TextBox AndAlso o.Multiline Then o.Select(value.Length, 0) : o.ScrollToCaret()
+                If TypeOf o Is TextBox AndAlso o.Multiline Then o.Select(o.TextLength, 0) : o.ScrollToCaret()
             End Set
         End Property
 
