@@ -1,11 +1,5 @@
-''' <summary>The records of the chat's КлиентСервер, Двойная панель and Большой список.</summary>
+''' <summary>The records of the chat's КлиентСервер and Большой список.</summary>
 Public Class KlientServer
-    Inherits MyObject
-    Public Sub New(ParamArray flags() As Boolean)
-    End Sub
-End Class
-
-Public Class DPanel
     Inherits MyObject
     Public Sub New(ParamArray flags() As Boolean)
     End Sub

@@ -82,12 +82,5 @@ Namespace peremens
                 Next
             End Set
         End Property
-
-        ''' <summary>Where a Двойная панель divides, from its left.</summary>
-        Public WriteOnly Property SplitterDistance As String
-            Set(value As String)
-                o.SplitterDistance = CInt(value)
-            End Set
-        End Property
     End Class
 End Namespace

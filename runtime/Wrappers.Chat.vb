@@ -158,19 +158,6 @@ Namespace MyTypes
         End Sub
     End Class
 
-    ''' <summary>Двойная панель: two halves side by side (Panel1, Panel2).</summary>
-    Public Class runDP
-        Inherits SplitContainer
-        Public MyObj As DPanel
-        Public ReadOnly Props As New Props(Me)
-        Public Shadows Event Created As EventHandler
-        Public Sub Load()
-        End Sub
-        Public Sub RaiseCreate()
-            RaiseEvent Created(Me, EventArgs.Empty)
-        End Sub
-    End Class
-
     ''' <summary>Большой список: a list of lines (Props.Items).</summary>
     Public Class runL
         Inherits ListBox
