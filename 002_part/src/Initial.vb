@@ -40,21 +40,11 @@ Partial Module CodeAlg
         Next
     End Sub 'Конец функции инициализации
 
-    ''' <summary>003_part's registration steps for one object: its record knows it, its field's
-    ''' name and its window, and joins the window's MyObjs; a window (no form) joins RunProj.f.</summary>
+    ''' <summary>Names an object and registers it (RunProj.Register) under its field's name, on the
+    ''' window form (none: it is a window).</summary>
     Private Sub Reg(obj As Object, rec As MyObject, name As String, Optional form As Forms = Nothing)
-        obj.MyObj = rec
-        rec.proj = proj
-        rec.obj = obj
-        rec.MyForm = If(form, DirectCast(rec, Forms))
         obj.Props.Name = perevesti(name, 1)
-        rec.VBname = (rec.MyForm.Props.Name & "0" & name & "0").Replace(" ", "_")
-        If form Is Nothing Then
-            Call ReDims(RunProj.f, 0, 0)
-            RunProj.f(RunProj.f.Length - 1) = rec
-        End If
-        Call ReDimsO(rec.MyForm.MyObjs, 0, 0)
-        rec.MyForm.MyObjs(rec.MyForm.MyObjs.Length - 1) = rec
+        Register(obj, rec, (If(form Is Nothing, name, form.Props.Name) & "0" & name & "0").Replace(" ", "_"), form)
     End Sub
 
     ''' <summary>Registers a control of the window f, puts it in parent and gives it its place, size,
