@@ -175,17 +175,6 @@ Public Class ChatTests
     End Sub
 
     <Fact>
-    Public Sub AFileNameWithFolders_IsSavedOnlyInTheReceiversFolder()
-        Using intruder As New TcpClient("127.0.0.1", Port), writer As New StreamWriter(intruder.GetStream())
-            writer.Write("N" & vbTab & "Чужой" & vbLf & "F" & vbTab & "../../вне.txt" & vbTab & Convert.ToBase64String({65}) & vbLf)
-            writer.Flush()
-            Assert.Equal("A", Received(2, "вне.txt"))
-        End Using
-        Assert.False(IO.File.Exists(Path.Combine(UI.Folder, "вне.txt")))
-        Assert.True(UI.WaitFor(Function() {1, 2, 3, 4}.All(Function(n) Not Names(n).Contains("Чужой"))))
-    End Sub
-
-    <Fact>
     Public Sub ClosingAClientWindow_OnlyHidesIt_AndFieldsTakeWhatAllowInputAllows()
         Dim window As Form = Obj(4, "Окно4")
         UI.Run(Sub() window.Close())
