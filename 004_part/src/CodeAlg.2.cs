@@ -131,8 +131,8 @@ sealed partial class CodeAlg
     }
 
     /// <summary>
-    /// Creates every object, registers the window, the media control, the button and the
-    /// helper-objects form, sets their Props, loads them, and raises Create (controls first).
+    /// Creates every object, registers (RunProj.Register) the window, the media control, the button
+    /// and the helper-objects form, sets their Props, loads them, and raises Create (controls first).
     /// </summary>
     public static void Initial()
     {
@@ -154,41 +154,10 @@ sealed partial class CodeAlg
         _Полезные_объекты0_Дата0 = new PoleznieObj("_Дата");
         _Полезные_объекты0_Расширенные_возможности0 = new PoleznieObj("_Расширенные возможности");
 
-        Окно10Окно10.MyObj = new Forms(true, false, true, false);
-        Окно10Окно10.MyObj.proj = RunProj.proj;
-        Окно10Окно10.MyObj.obj = Окно10Окно10;
-        Окно10Окно10.MyObj.VBname = "Окно10Окно10";
-        Окно10Окно10.MyObj.MyObj.MyForm = Окно10Окно10.MyObj;
-        Functions.ReDims(ref RunProj.f, 0, 0);
-        RunProj.f[RunProj.f.Length - 1] = Окно10Окно10.MyObj;
-        Functions.ReDimsO(ref Окно10Окно10.MyObj.MyForm.MyObjs, 0, 0);
-        Окно10Окно10.MyObj.MyForm.MyObjs[Окно10Окно10.MyObj.MyForm.MyObjs.Length - 1] = Окно10Окно10.MyObj;
-
-        Окно10Медиа10.MyObj = new Media(true, true, false);
-        Окно10Медиа10.MyObj.proj = RunProj.proj;
-        Окно10Медиа10.MyObj.obj = Окно10Медиа10;
-        Окно10Медиа10.MyObj.VBname = "Окно10Медиа10";
-        Окно10Медиа10.MyObj.MyObj.MyForm = Окно10Окно10.MyObj;
-        Functions.ReDimsO(ref Окно10Медиа10.MyObj.MyForm.MyObjs, 0, 0);
-        Окно10Медиа10.MyObj.MyForm.MyObjs[Окно10Медиа10.MyObj.MyForm.MyObjs.Length - 1] = Окно10Медиа10.MyObj;
-
-        Окно10КнопкаНаВесьЭкран0.MyObj = new Button(true, true, false);
-        Окно10КнопкаНаВесьЭкран0.MyObj.proj = RunProj.proj;
-        Окно10КнопкаНаВесьЭкран0.MyObj.obj = Окно10КнопкаНаВесьЭкран0;
-        Окно10КнопкаНаВесьЭкран0.MyObj.VBname = "Окно10КнопкаНаВесьЭкран0";
-        Окно10КнопкаНаВесьЭкран0.MyObj.MyObj.MyForm = Окно10Окно10.MyObj;
-        Functions.ReDimsO(ref Окно10КнопкаНаВесьЭкран0.MyObj.MyForm.MyObjs, 0, 0);
-        Окно10КнопкаНаВесьЭкран0.MyObj.MyForm.MyObjs[Окно10КнопкаНаВесьЭкран0.MyObj.MyForm.MyObjs.Length - 1] = Окно10КнопкаНаВесьЭкран0.MyObj;
-
-        _Полезные_объекты0_Полезные_объекты0.MyObj = new Forms(true, false, true, false);
-        _Полезные_объекты0_Полезные_объекты0.MyObj.proj = RunProj.proj;
-        _Полезные_объекты0_Полезные_объекты0.MyObj.obj = _Полезные_объекты0_Полезные_объекты0;
-        _Полезные_объекты0_Полезные_объекты0.MyObj.VBname = "_Полезные_объекты0_Полезные_объекты0";
-        _Полезные_объекты0_Полезные_объекты0.MyObj.MyObj.MyForm = _Полезные_объекты0_Полезные_объекты0.MyObj;
-        Functions.ReDims(ref RunProj.f, 0, 0);
-        RunProj.f[RunProj.f.Length - 1] = _Полезные_объекты0_Полезные_объекты0.MyObj;
-        Functions.ReDimsO(ref _Полезные_объекты0_Полезные_объекты0.MyObj.MyForm.MyObjs, 0, 0);
-        _Полезные_объекты0_Полезные_объекты0.MyObj.MyForm.MyObjs[_Полезные_объекты0_Полезные_объекты0.MyObj.MyForm.MyObjs.Length - 1] = _Полезные_объекты0_Полезные_объекты0.MyObj;
+        RunProj.Register(Окно10Окно10, new Forms(true, false, true, false), "Окно10Окно10");
+        RunProj.Register(Окно10Медиа10, new Media(true, true, false), "Окно10Медиа10", Окно10Окно10.MyObj);
+        RunProj.Register(Окно10КнопкаНаВесьЭкран0, new Button(true, true, false), "Окно10КнопкаНаВесьЭкран0", Окно10Окно10.MyObj);
+        RunProj.Register(_Полезные_объекты0_Полезные_объекты0, new Forms(true, false, true, false), "_Полезные_объекты0_Полезные_объекты0");
 
         Окно10Окно10.Controls.Add(Окно10Медиа10);
         Окно10Окно10.Controls.Add(Окно10КнопкаНаВесьЭкран0);
