@@ -13,8 +13,6 @@ Public Class WebEngine
     Public Event NewWindow As CancelEventHandler
     Public Event CanGoBackChanged As EventHandler
     Public Event CanGoForwardChanged As EventHandler
-    ''' <summary>Raised when a page (or its error text) is shown.</summary>
-    Public Event DocumentCompleted As EventHandler
 
     Private ReadOnly History As New List(Of String)
     Private Current As Integer = -1
@@ -134,7 +132,6 @@ Public Class WebEngine
                 Controls.Add(New Windows.Forms.Label With {.Text = text, .AutoSize = True, .UseMnemonic = False, .MaximumSize = New Size(Math.Max(ClientSize.Width - 25, 50), 0)})
             End If
         Next
-        RaiseEvent DocumentCompleted(Me, EventArgs.Empty)
     End Sub
 
     ''' <summary>A link for a new window asks first (NewWindow); unless cancelled, it opens in a
