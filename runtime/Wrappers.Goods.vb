@@ -146,7 +146,12 @@ Namespace MyTypes
             Dim line = Sub(texts As String(), f As Font)
                            Dim x As Single = area.Left
                            For i = 0 To cols.Length - 1
-                               g.DrawString(texts(i), f, Brushes.Black, New RectangleF(x, y, cols(i).Width * scale, h))
+                               ' (Mono prints no text drawn into a rectangle: each cell's text is cut to its column.)
+                               Dim text = texts(i)
+                               Do While text <> "" AndAlso g.MeasureString(text, f).Width > cols(i).Width * scale
+                                   text = text.Remove(text.Length - 1)
+                               Loop
+                               g.DrawString(text, f, Brushes.Black, x, y)
                                x += cols(i).Width * scale
                            Next
                            y += h

@@ -233,6 +233,12 @@ Public Class GoodsTests
         Dim before = Directory.GetFiles(pdf).Length
         Modal(Sub() CodeAlg.Окно20КнопкаПечать0.PerformClick(), AddressOf Accept)
         Assert.True(UI.WaitFor(Function() Directory.GetFiles(pdf).Length > before, 60), "no PDF in " & pdf)
+        Threading.Thread.Sleep(1000)
+        Dim printed = Directory.GetFiles(pdf).OrderBy(Function(f) File.GetLastWriteTime(f)).Last()
+        Dim text = Process.Start(New ProcessStartInfo("pdftotext", """" & printed & """ -") With {
+            .UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd()
+        ' (cups-pdf's fonts keep no reliable letters for pdftotext: the caption, the heads and each row are a line.)
+        Assert.True(text.Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Length >= 2 + UI.Get(Function() CodeAlg.Окно20ТаблицаОтчета0.Rows.Count), text)
     End Sub
 
     <Fact>
