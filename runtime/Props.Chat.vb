@@ -1,6 +1,6 @@
 Namespace peremens
 
-    ' The chat's КлиентСервер (runCS), its Двойная панель (runDP) and its Большой список (runL).
+    ' The chat's КлиентСервер (runCS) and its Большой список (runL).
     Partial Public Class Props
         ''' <summary>"Да": the КлиентСервер is a server, listening on Port; else a client.</summary>
         Public WriteOnly Property Server As String

@@ -160,7 +160,7 @@ Namespace peremens
 
         Public WriteOnly Property Readonlytable As String
             Set(value As String)
-                o.ReadOnly = DaOrNet(value)
+                [ReadOnly] = value
             End Set
         End Property
 
