@@ -24,6 +24,12 @@ Namespace MyTypes
             If e.Action = DataRowAction.Add Then OnRowsAdded(New DataGridViewRowsAddedEventArgs(RowCount - 1, 1))
         End Sub
 
+        ''' <summary>Mono's table moves its selection to the row under a right click: the selection
+        ''' stays as it is, and the right click only opens the context menu.</summary>
+        Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
+            If e.Button <> MouseButtons.Right Then MyBase.OnMouseDown(e)
+        End Sub
+
         Public Sub Load()
         End Sub
         Public Sub RaiseCreate()

@@ -10,12 +10,13 @@ Namespace MyTypes
         Public ReadOnly Props As New Props(Me)
         Public Shadows Event Created As EventHandler
 
-        ''' <summary>Shows the window once it is built, if its Visible says so.</summary>
         Public Shadows Sub Load()
-            If DaOrNet(Props.Visible) Then Show()
         End Sub
 
+        ''' <summary>Shows the window, if its Visible says so, once the program is built (so the
+        ''' focus it gives a control reaches that control's handler); then raises its creation.</summary>
         Public Sub RaiseCreate()
+            If DaOrNet(Props.Visible) Then Show()
             RaiseEvent Created(Me, EventArgs.Empty)
         End Sub
 

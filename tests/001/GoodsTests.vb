@@ -5,6 +5,7 @@ Imports System.IO
 Public Class GoodsTests
     Private Shared ReadOnly Dir As String = Fresh()
     Private Shared ReadOnly Report2HiddenAtStart As Boolean
+    Private Shared ReadOnly MenuOwnerAtStart As String
 
     Shared Sub New()
         Dim folder = Dir ' (the window thread can't read this class's fields before this ends)
@@ -13,6 +14,7 @@ Public Class GoodsTests
                    CodeAlg.Initial()
                End Sub)
         Report2HiddenAtStart = UI.Get(Function() Not CodeAlg.Окно20Окно20.Visible)
+        MenuOwnerAtStart = UI.Get(Function() CodeAlg.Окно10МенюТаблиц0.Props.Ownerobject)
     End Sub
 
     ''' <summary>A new folder with a copy of the database as the program ships it.</summary>
@@ -154,12 +156,11 @@ Public Class GoodsTests
     End Sub
 
     <Fact>
-    Public Sub Job6_ContextMenu_ActsOnTheTableThatHadTheFocus()
+    Public Sub Job6_ContextMenu_ActsOnTheTableThatHadTheFocus_FromTheStart_OnTheSelectionARightClickKeeps()
         Dim t1 = CodeAlg.Окно10Таблица10, t2 = CodeAlg.Окно10Таблица20
-        UI.Raise(t1, "OnGotFocus", EventArgs.Empty)
-        UI.Raise(t2, "OnGotFocus", EventArgs.Empty)
-        Assert.Equal("Таблица2", CodeAlg.Окно10МенюТаблиц0.Props.Ownerobject)
+        Assert.Equal("Таблица2", MenuOwnerAtStart) ' the table that has the focus as Окно1 opens
         UI.Run(Sub()
+                   t2.Focus()
                    t2.Props.Rowsadd("24", "Копия", "1")
                    t2.ClearSelection()
                    t2.Rows(t2.Rows.Count - 1).Selected = True
@@ -171,12 +172,15 @@ Public Class GoodsTests
                    t2.ClearSelection()
                    t2.Rows(t2.Rows.Count - 1).Selected = True
                    t2.Rows(t2.Rows.Count - 2).Selected = True
-                   CodeAlg.Окно10ПунктУдалить0.PerformClick()
                End Sub)
+        Dim other = UI.Get(Function() t2.GetCellDisplayRectangle(1, 0, False))
+        UI.Raise(t2, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, other.X + 5, other.Y + 5, 0))
+        UI.Run(Sub() CodeAlg.Окно10ПунктУдалить0.PerformClick())
         Assert.Equal(0, Count(t2, "24|Копия|1"))
         Assert.Empty(Stored("SELECT * FROM Наличие_в_магазинах WHERE Код_товара = 24"))
+        UI.Run(Sub() t1.Focus())
         UI.Run(Sub() CodeAlg.Окно10ПунктВыделитьВсе0.PerformClick())
-        Assert.True(UI.Get(Function() t2.SelectedRows.Count = t2.Rows.Count AndAlso t2.Rows.Count > 0))
+        Assert.True(UI.Get(Function() t1.SelectedRows.Count = t1.Rows.Count AndAlso t1.Rows.Count > 0))
     End Sub
 
     <Fact>
