@@ -92,8 +92,10 @@ Public Class WebEngine
         Fetch(Address)
     End Sub
 
+    ''' <summary>Loads the page; the status line shows its address until the page is shown.</summary>
     Private Sub Fetch(address As String)
         If Loader IsNot Nothing Then Loader.CancelAsync()
+        StatusText = address
         Loader = New WebClient With {.Encoding = System.Text.Encoding.UTF8}
         AddHandler Loader.DownloadStringCompleted, AddressOf Loaded
         Try
@@ -121,7 +123,7 @@ Public Class WebEngine
             Dim href = Regex.Match(part, "^<a\b[^>]*\bhref\s*=\s*[""']?([^""'\s>]+)", RegexOptions.IgnoreCase)
             If href.Success Then
                 Dim link As New LinkLabel With {.Text = If(text = "", href.Groups(1).Value, text), .AutoSize = True, .UseMnemonic = False,
-                    .Tag = New Uri(New Uri(address), WebUtility.HtmlDecode(href.Groups(1).Value)).ToString()}
+                    .Tag = New Uri(New Uri(address), WebUtility.HtmlDecode(href.Groups(1).Value)).AbsoluteUri}
                 Dim blank = Regex.IsMatch(part, "^<a\b[^>]*\btarget\s*=\s*[""']?_blank", RegexOptions.IgnoreCase)
                 AddHandler link.MouseEnter, Sub() StatusText = link.Tag
                 AddHandler link.Enter, Sub() StatusText = link.Tag
@@ -132,6 +134,7 @@ Public Class WebEngine
                 Controls.Add(New Windows.Forms.Label With {.Text = text, .AutoSize = True, .UseMnemonic = False, .MaximumSize = New Size(Math.Max(ClientSize.Width - 25, 50), 0)})
             End If
         Next
+        StatusText = ""
     End Sub
 
     ''' <summary>A link for a new window asks first (NewWindow); unless cancelled, it opens in a

@@ -4,8 +4,8 @@ Imports System.Drawing
 ''' <summary>The browser (003_part), built by its own Initial on the tests' window thread.</summary>
 Public Class BrowserTests
     Private Shared ReadOnly Pages As New Dictionary(Of String, String) From {
-        {"/", "<p>Первая страница</p><a href=""two.html"">Вторая</a> <a href=""two.html"" target=""_blank"">В новом окне</a>"},
-        {"/two.html", "<p>Вторая страница</p>"}}
+        {"/", "<p>Первая страница</p><a href=""two.html"">Вторая</a> <a href=""a%20b.html"" target=""_blank"">В новом окне</a>"},
+        {"/two.html", "<p>Вторая страница</p>"}, {"/a%20b.html", "<p>Страница из нового окна</p>"}}
     Private Shared ReadOnly Site As String = UI.Serve(Pages)
     Private Shared ReadOnly FirstPage As String
 
@@ -102,24 +102,37 @@ Public Class BrowserTests
     End Sub
 
     <Fact>
-    Public Sub StatusLine_ShowsTheLinkPointedAt_AndKeepsTheLastLink()
-        Go(Site, "Первая страница")
+    Public Sub StatusLine_ShowsTheAddressWhileLoading_TheLinkPointedAt_AndKeepsTheLastLink()
+        Dim status = CodeAlg.Окно10Надпись20
+        Assert.Equal(Site, UI.Get(Function()
+                                      CodeAlg.Окно10Текст10.Text = Site
+                                      CodeAlg.Окно10Кнопка10.PerformClick()
+                                      Return status.Text
+                                  End Function))
+        Opened(Site, "Первая страница")
+        Assert.Equal("", UI.Get(Function() status.Text))
         UI.Raise(Link("Вторая"), "OnMouseEnter", EventArgs.Empty)
         Assert.Equal(Site & "two.html", UI.Get(Function() CodeAlg.Окно10Надпись20.Text))
         UI.Raise(Link("Вторая"), "OnMouseLeave", EventArgs.Empty)
         Assert.Equal("", UI.Get(Function() CodeAlg.Окно10Надпись20.Text))
         ' An empty status is not a link: lastLink keeps the one before it.
         Assert.Equal(Site & "two.html", UI.Get(Function() Browser.lastLink))
+        ' A link followed with the keyboard: the next page, once shown, clears the status line.
+        UI.Raise(Link("Вторая"), "OnEnter", EventArgs.Empty)
+        UI.Raise(Link("Вторая"), "OnLinkClicked", New LinkLabelLinkClickedEventArgs(UI.Get(Function() Link("Вторая").Links(0))))
+        Opened(Site & "two.html", "Вторая страница")
+        Assert.Equal("", UI.Get(Function() status.Text))
     End Sub
 
     <Fact>
-    Public Sub NewWindowLink_OpensInThisBrowser()
+    Public Sub NewWindowLink_OpensItsEscapedAddressInThisBrowser()
         Go(Site, "Первая страница")
         Dim windows = UI.Get(Function() Application.OpenForms.Count)
+        UI.Raise(Link("Вторая"), "OnMouseEnter", EventArgs.Empty)
         Dim blank = Link("В новом окне")
         UI.Raise(blank, "OnMouseEnter", EventArgs.Empty)
         UI.Raise(blank, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(UI.Get(Function() blank.Links(0))))
-        Opened(Site & "two.html", "Вторая страница")
+        Opened(Site & "a%20b.html", "Страница из нового окна")
         Assert.Equal(windows, UI.Get(Function() Application.OpenForms.Count))
     End Sub
 
