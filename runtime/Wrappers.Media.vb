@@ -25,7 +25,7 @@ Namespace MyTypes
         End Sub
 
         ''' <summary>On the whole screen the player moves to a borderless window as large as the
-        ''' screen; back, it returns to its place on its window.</summary>
+        ''' screen; back (also when that window is closed), it returns to its place on its window.</summary>
         Public WriteOnly Property FullScreen As Boolean
             Set(value As Boolean)
                 If value = (Whole IsNot Nothing) Then Return
@@ -33,6 +33,7 @@ Namespace MyTypes
                     Home = Parent : Place = Bounds
                     Whole = New Form With {.FormBorderStyle = FormBorderStyle.None, .StartPosition = FormStartPosition.Manual,
                         .Bounds = Screen.PrimaryScreen.Bounds, .ShowInTaskbar = False}
+                    AddHandler Whole.FormClosed, Sub() FullScreen = False
                     Parent = Whole
                     Bounds = Whole.ClientRectangle
                     Whole.Show()

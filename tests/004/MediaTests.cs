@@ -35,7 +35,7 @@ public class MediaTests
     }
 
     [Fact]
-    public void FullScreenButton_PutsTheMediaOnTheWholeScreen_DoubleClickBringsItBack()
+    public void FullScreenButton_PutsTheMediaOnTheWholeScreen_DoubleClickOrClosingItBringsItBack()
     {
         var window = CodeAlg.Окно10Окно10;
         var place = UI.Get(() => Media.Bounds);
@@ -45,6 +45,12 @@ public class MediaTests
             && Media.RectangleToScreen(Media.ClientRectangle) == Screen.PrimaryScreen.Bounds && Player.Size == Media.ClientSize));
         UI.Raise(Player, "OnDoubleClick", EventArgs.Empty);
         Assert.True(UI.WaitFor(() => Media.Parent == window && Media.Bounds == place && Player.Size == place.Size));
+        UI.Run(() => CodeAlg.Окно10КнопкаНаВесьЭкран0.PerformClick());
+        UI.Run(() => Media.FindForm().Close());
+        Assert.True(UI.WaitFor(() => Media.Parent == window && Media.Bounds == place && !Player.IsDisposed));
+        UI.Run(() => CodeAlg.Окно10КнопкаНаВесьЭкран0.PerformClick());
+        Assert.True(UI.Get(() => Media.FindForm() != window));
+        UI.Raise(Player, "OnDoubleClick", EventArgs.Empty);
     }
 
     [Fact]
