@@ -12,7 +12,7 @@ Partial Module CodeAlg
         If DaOrNet(Окно10Окно10.Props.ForbidClose) Then e.Cancel = True : Return
         ' MainForm is compared case-insensitively with the translated "Да", while the Disposed
         ' handler reads the same property through DaOrNet.
-        If UCase(Окно10Окно10.Props.MainForm) = UCase(trans("Да")) Or proj.isCLOSING Then Окно10Окно10.Hide() : Application.Exit() : Return
+        If UCase(Окно10Окно10.Props.MainForm) = UCase(trans("Да")) Or proj.isCLOSING Then Окно10Окно10.Hide() : proj.isCLOSING = True : Application.Exit() : Return
         ' A window that is not the main one, with no shutdown under way, is kept alive and only
         ' hidden, so it can be shown again later.
         e.Cancel = True
@@ -57,7 +57,7 @@ Partial Module CodeAlg
 
     Public Sub Окно20Окно20_FormClosingNado(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Окно20Окно20.FormClosing
         If DaOrNet(Окно20Окно20.Props.ForbidClose) Then e.Cancel = True : Return
-        If UCase(Окно20Окно20.Props.MainForm) = UCase(trans("Да")) Or proj.isCLOSING Then Окно20Окно20.Hide() : Application.Exit() : Return
+        If UCase(Окно20Окно20.Props.MainForm) = UCase(trans("Да")) Or proj.isCLOSING Then Окно20Окно20.Hide() : proj.isCLOSING = True : Application.Exit() : Return
         e.Cancel = True
         Окно20Окно20.Hide()
     End Sub
@@ -68,7 +68,7 @@ Partial Module CodeAlg
 
     Public Sub _Полезные_объекты0_Полезные_объекты0_FormClosingNado(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles _Полезные_объекты0_Полезные_объекты0.FormClosing
         If DaOrNet(_Полезные_объекты0_Полезные_объекты0.Props.ForbidClose) Then e.Cancel = True : Return
-        If UCase(_Полезные_объекты0_Полезные_объекты0.Props.MainForm) = UCase(trans("Да")) Or proj.isCLOSING Then _Полезные_объекты0_Полезные_объекты0.Hide() : Application.Exit() : Return
+        If UCase(_Полезные_объекты0_Полезные_объекты0.Props.MainForm) = UCase(trans("Да")) Or proj.isCLOSING Then _Полезные_объекты0_Полезные_объекты0.Hide() : proj.isCLOSING = True : Application.Exit() : Return
         e.Cancel = True
         _Полезные_объекты0_Полезные_объекты0.Hide()
     End Sub

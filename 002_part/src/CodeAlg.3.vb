@@ -27,6 +27,7 @@ Partial Module CodeAlg
             ' another language or spelling falls through to the hide-only branch.
             If UCase(Окно10Окно10.Props.MainForm) = UCase(trans("Да", False, False, False, False)) Or proj.isCLOSING Then
                 Окно10Окно10.Hide()
+                proj.isCLOSING = True
                 Application.Exit()
             Else
                 ' Cancelling keeps the form from being disposed. That matters because its
@@ -64,6 +65,7 @@ Partial Module CodeAlg
         Else
             If UCase(Окно20Окно20.Props.MainForm) = UCase(trans("Да", False, False, False, False)) Or proj.isCLOSING Then
                 Окно20Окно20.Hide()
+                proj.isCLOSING = True
                 Application.Exit()
             Else
                 e.Cancel = True
@@ -112,6 +114,7 @@ Partial Module CodeAlg
         Else
             If UCase(Окно30Окно30.Props.MainForm) = UCase(trans("Да", False, False, False, False)) Or proj.isCLOSING Then
                 Окно30Окно30.Hide()
+                proj.isCLOSING = True
                 Application.Exit()
             Else
                 e.Cancel = True
@@ -160,6 +163,7 @@ Partial Module CodeAlg
         Else
             If UCase(Окно40Окно40.Props.MainForm) = UCase(trans("Да", False, False, False, False)) Or proj.isCLOSING Then
                 Окно40Окно40.Hide()
+                proj.isCLOSING = True
                 Application.Exit()
             Else
                 e.Cancel = True
@@ -208,6 +212,7 @@ Partial Module CodeAlg
         Else
             If UCase(_Полезные_объекты0_Полезные_объекты0.Props.MainForm) = UCase(trans("Да", False, False, False, False)) Or proj.isCLOSING Then
                 _Полезные_объекты0_Полезные_объекты0.Hide()
+                proj.isCLOSING = True
                 Application.Exit()
             Else
                 e.Cancel = True

@@ -29,6 +29,7 @@ If DaOrNet(Окно10Окно10.Props.ForbidClose) Then
     e.Cancel = True
 ElseIf UCase(Окно10Окно10.Props.MainForm) = UCase(trans("Да", False, False, False, False)) Or proj.isCLOSING Then
     Окно10Окно10.Hide()
+    proj.isCLOSING = True
     System.Windows.Forms.Application.Exit()
 Else
     ' Cancelling keeps the form and its controls alive. Hiding removes it from the screen without
@@ -112,6 +113,7 @@ If DaOrNet(_Полезные_объекты0_Полезные_объекты0.Pr
     e.Cancel = True
 ElseIf UCase(_Полезные_объекты0_Полезные_объекты0.Props.MainForm) = UCase(trans("Да", False, False, False, False)) Or proj.isCLOSING Then
     _Полезные_объекты0_Полезные_объекты0.Hide()
+    proj.isCLOSING = True
     System.Windows.Forms.Application.Exit()
 Else
     e.Cancel = True

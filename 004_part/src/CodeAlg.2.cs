@@ -56,7 +56,7 @@ sealed partial class CodeAlg
     public static void Окно10Окно10_FormClosingNado(object sender, FormClosingEventArgs e)
     {
         if (Functions.DaOrNet(Окно10Окно10.Props.ForbidClose)) { e.Cancel = true; return; }
-        if (Strings.UCase(Окно10Окно10.Props.MainForm) == Strings.UCase(Functions.trans("Да")) || RunProj.proj.isCLOSING) { Окно10Окно10.Hide(); Application.Exit(); return; }
+        if (Strings.UCase(Окно10Окно10.Props.MainForm) == Strings.UCase(Functions.trans("Да")) || RunProj.proj.isCLOSING) { Окно10Окно10.Hide(); RunProj.proj.isCLOSING = true; Application.Exit(); return; }
         e.Cancel = true;
         Окно10Окно10.Hide();
     }
@@ -69,7 +69,7 @@ sealed partial class CodeAlg
     public static void _Полезные_объекты0_Полезные_объекты0_FormClosingNado(object sender, FormClosingEventArgs e)
     {
         if (Functions.DaOrNet(_Полезные_объекты0_Полезные_объекты0.Props.ForbidClose)) { e.Cancel = true; return; }
-        if (Strings.UCase(_Полезные_объекты0_Полезные_объекты0.Props.MainForm) == Strings.UCase(Functions.trans("Да")) || RunProj.proj.isCLOSING) { _Полезные_объекты0_Полезные_объекты0.Hide(); Application.Exit(); return; }
+        if (Strings.UCase(_Полезные_объекты0_Полезные_объекты0.Props.MainForm) == Strings.UCase(Functions.trans("Да")) || RunProj.proj.isCLOSING) { _Полезные_объекты0_Полезные_объекты0.Hide(); RunProj.proj.isCLOSING = true; Application.Exit(); return; }
         e.Cancel = true;
         _Полезные_объекты0_Полезные_объекты0.Hide();
     }
