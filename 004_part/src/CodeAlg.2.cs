@@ -17,9 +17,7 @@ sealed partial class CodeAlg
     {
         get
         {
-            var ret = _Окно10Окно10;
-            return ret;
-
+            return _Окно10Окно10;
         }
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
         set

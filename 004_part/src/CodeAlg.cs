@@ -17,9 +17,7 @@ sealed partial class CodeAlg
     {
         get
         {
-            var ret = _Окно10ПамятьБегунок0;
-            return ret;
-
+            return _Окно10ПамятьБегунок0;
         }
         // The slider needs no rewiring because no events are attached. The lock only serializes
         // this store against the other synchronized setters of the class.
@@ -39,9 +37,7 @@ sealed partial class CodeAlg
     {
         get
         {
-            var ret = _Окно10КнопкаНаВесьЭкран0;
-            return ret;
-
+            return _Окно10КнопкаНаВесьЭкран0;
         }
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
         set
@@ -74,9 +70,7 @@ sealed partial class CodeAlg
     {
         get
         {
-            var ret = _Окно10Медиа10;
-            return ret;
-
+            return _Окно10Медиа10;
         }
         // A synchronized static setter locks on the CodeAlg type object. All synchronized setters
         // in this class therefore share one lock, while the getters take none and may read a value
@@ -120,9 +114,7 @@ sealed partial class CodeAlg
     {
         get
         {
-            var ret = __Полезные_объекты0_Полезные_объекты0;
-            return ret;
-
+            return __Полезные_объекты0_Полезные_объекты0;
         }
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
         set
@@ -157,9 +149,7 @@ sealed partial class CodeAlg
     {
         get
         {
-            var ret = __Полезные_объекты0_Экран0;
-            return ret;
-
+            return __Полезные_объекты0_Экран0;
         }
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
         set
@@ -174,9 +164,7 @@ sealed partial class CodeAlg
     {
         get
         {
-            var ret = __Полезные_объекты0_Файлы_и_папки0;
-            return ret;
-
+            return __Полезные_объекты0_Файлы_и_папки0;
         }
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
         set
@@ -191,9 +179,7 @@ sealed partial class CodeAlg
     {
         get
         {
-            var ret = __Полезные_объекты0_Прерывания0;
-            return ret;
-
+            return __Полезные_объекты0_Прерывания0;
         }
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
         set
@@ -208,9 +194,7 @@ sealed partial class CodeAlg
     {
         get
         {
-            var ret = __Полезные_объекты0_Система0;
-            return ret;
-
+            return __Полезные_объекты0_Система0;
         }
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
         set
@@ -225,9 +209,7 @@ sealed partial class CodeAlg
     {
         get
         {
-            var ret = __Полезные_объекты0_Реестр0;
-            return ret;
-
+            return __Полезные_объекты0_Реестр0;
         }
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
         set
@@ -242,9 +224,7 @@ sealed partial class CodeAlg
     {
         get
         {
-            var ret = __Полезные_объекты0_Вызвать_событие0;
-            return ret;
-
+            return __Полезные_объекты0_Вызвать_событие0;
         }
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
         set
@@ -259,9 +239,7 @@ sealed partial class CodeAlg
     {
         get
         {
-            var ret = __Полезные_объекты0_Текст0;
-            return ret;
-
+            return __Полезные_объекты0_Текст0;
         }
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
         set
@@ -276,9 +254,7 @@ sealed partial class CodeAlg
     {
         get
         {
-            var ret = __Полезные_объекты0_Показать_сообщение0;
-            return ret;
-
+            return __Полезные_объекты0_Показать_сообщение0;
         }
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
         set
@@ -293,9 +269,7 @@ sealed partial class CodeAlg
     {
         get
         {
-            var ret = __Полезные_объекты0_Дата0;
-            return ret;
-
+            return __Полезные_объекты0_Дата0;
         }
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
         set
@@ -310,9 +284,7 @@ sealed partial class CodeAlg
     {
         get
         {
-            var ret = __Полезные_объекты0_Расширенные_возможности0;
-            return ret;
-
+            return __Полезные_объекты0_Расширенные_возможности0;
         }
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
         set
