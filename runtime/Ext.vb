@@ -18,10 +18,6 @@ Namespace Ext
             Return UCase(CStr(value)) = UCase("Да")
         End Function
 
-        Public Function returnBoolean(value As Object) As Boolean
-            Return CBool(value)
-        End Function
-
         Public Function ToDouble(value As Object) As Double
             Return Val(CStr(value).Replace(","c, "."c))
         End Function

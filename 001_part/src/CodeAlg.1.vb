@@ -26,7 +26,7 @@ Partial Module CodeAlg
         Dim ps As New PropertysSobyt(Окно10ГалочкаВыделений0.MyObj, e, , "Изменение отметки")
         ' Checked is compared with "Да" after UCase, so case does not matter. Checked means cell
         ' selection, anything else means row selection.
-        If returnBoolean(UCase(GetObjFromUniqName("Окно1.ГалочкаВыделений").Props.Checked) = UCase("Да")) Then
+        If UCase(GetObjFromUniqName("Окно1.ГалочкаВыделений").Props.Checked) = UCase("Да") Then
             GetObjFromUniqName("Окно1.Таблица2").Props.Selectionmode = "ячейки"
         Else
             GetObjFromUniqName("Окно1.Таблица2").Props.Selectionmode = "строки"
@@ -56,7 +56,7 @@ Partial Module CodeAlg
         
         ' The walk ends only when Getfirstrow or Getnextrow returns "-1". On an empty table the
         ' first lookup already gives "-1", so no row is touched.
-        Do While returnBoolean(GetObjFromUniqName("Окно1.ПамятьНомерСтроки").Props.Value <> "-1")
+        Do While GetObjFromUniqName("Окно1.ПамятьНомерСтроки").Props.Value <> "-1"
         
         ' This lets the window process pending messages during a long walk.
         System.Windows.Forms.Application.DoEvents()

@@ -58,23 +58,23 @@ Partial Module CodeAlg
 
         ' Selectedindex is compared as text against "0" to "5"; any other index, such as -1,
         ' leaves the query text unchanged.
-        If returnBoolean(UCase(RunProj.GetObjFromUniqName("Окно1.СписокОтчетов").Props.Selectedindex) = UCase(CStr(0))) Then
+        If UCase(RunProj.GetObjFromUniqName("Окно1.СписокОтчетов").Props.Selectedindex) = UCase("0") Then
             RunProj.GetObjFromUniqName("Окно1.ТекстЗапроса").Props.Text = "SELECT * FROM Наименования_Товаров WHERE Цена > 100"
-        ElseIf returnBoolean(UCase(RunProj.GetObjFromUniqName("Окно1.СписокОтчетов").Props.Selectedindex) = UCase(CStr(1))) Then
+        ElseIf UCase(RunProj.GetObjFromUniqName("Окно1.СписокОтчетов").Props.Selectedindex) = UCase("1") Then
             RunProj.GetObjFromUniqName("Окно1.ТекстЗапроса").Props.Text = "SELECT * FROM Наименования_Товаров WHERE Наименование LIKE 'в%'"
-        ElseIf returnBoolean(UCase(RunProj.GetObjFromUniqName("Окно1.СписокОтчетов").Props.Selectedindex) = UCase(CStr(2))) Then
+        ElseIf UCase(RunProj.GetObjFromUniqName("Окно1.СписокОтчетов").Props.Selectedindex) = UCase("2") Then
             ' Access reads #...# date literals as month/day/year.
             RunProj.GetObjFromUniqName("Окно1.ТекстЗапроса").Props.Text = "SELECT * FROM Наименования_Товаров WHERE Дата > #06/25/2008# ORDER BY Дата DESC"
 
-        ElseIf returnBoolean(UCase(RunProj.GetObjFromUniqName("Окно1.СписокОтчетов").Props.Selectedindex) = UCase(CStr(3))) Then
+        ElseIf UCase(RunProj.GetObjFromUniqName("Окно1.СписокОтчетов").Props.Selectedindex) = UCase("3") Then
             RunProj.GetObjFromUniqName("Окно1.ТекстЗапроса").Props.Text = "SELECT SUM(Количество) as Количество_валенок FROM Наличие_в_магазинах WHERE Код_товара = 1"
-        ElseIf returnBoolean(UCase(RunProj.GetObjFromUniqName("Окно1.СписокОтчетов").Props.Selectedindex) = UCase(CStr(4))) Then
+        ElseIf UCase(RunProj.GetObjFromUniqName("Окно1.СписокОтчетов").Props.Selectedindex) = UCase("4") Then
             RunProj.GetObjFromUniqName("Окно1.ТекстЗапроса").Props.Text = "SELECT Магазин," & vbNewLine & _
 "    (SELECT Наименование FROM Наименования_товаров WHERE Код=Код_товара) as Наименование," & vbNewLine & _
 "    (SELECT Цена FROM Наименования_товаров WHERE Код=Код_товара) * Количество as Общая_стоимость" & vbNewLine & _
 "FROM Наличие_в_магазинах" & vbNewLine & _
 "ORDER BY Магазин"
-        ElseIf returnBoolean(UCase(RunProj.GetObjFromUniqName("Окно1.СписокОтчетов").Props.Selectedindex) = UCase(CStr(5))) Then
+        ElseIf UCase(RunProj.GetObjFromUniqName("Окно1.СписокОтчетов").Props.Selectedindex) = UCase("5") Then
             ' Grouping is by product name, so different products sharing a name are summed
             ' together.
             RunProj.GetObjFromUniqName("Окно1.ТекстЗапроса").Props.Text = "SELECT Наименование, SUM(Общая_стоимость) as Суммарная_стоимость " & vbNewLine & _

@@ -17,7 +17,7 @@ Partial Module CodeAlg
         If RunProj.isINITIALIZATED Then Exit Sub
         Dim Nado As New PropertysSobyt(Окно30КлиентСервер10.MyObj, e, Nothing, "Отправился текст")
         RunProj.GetObjFromUniqName("Окно3.КлиентСервер1").Props.Textboxstring = RunProj.GetObjFromUniqName("Окно3.КлиентСервер1").Props.Nameinnetwork & ": "
-        If returnBoolean(RunProj.GetObjFromUniqName("Окно3.КлиентСервер1").Props.Senttext <> "") Then
+        If RunProj.GetObjFromUniqName("Окно3.КлиентСервер1").Props.Senttext <> "" Then
             RunProj.GetObjFromUniqName("Окно3.Текст1").Props.Text = RunProj.GetObjFromUniqName("Окно3.Текст1").Props.Text & "ВЫ:" & RunProj.GetObjFromUniqName("Окно3.КлиентСервер1").Props.Senttext & "" & vbCrLf & ""
         End If
         Nado.Zavershit()
@@ -53,7 +53,7 @@ Partial Module CodeAlg
         If RunProj.isINITIALIZATED Then Exit Sub
         Dim Nado As New PropertysSobyt(Окно40КлиентСервер10.MyObj, e, Nothing, "Отправился текст")
         RunProj.GetObjFromUniqName("Окно4.КлиентСервер1").Props.Textboxstring = RunProj.GetObjFromUniqName("Окно4.КлиентСервер1").Props.Nameinnetwork & ": "
-        If returnBoolean(RunProj.GetObjFromUniqName("Окно4.КлиентСервер1").Props.Senttext <> "") Then
+        If RunProj.GetObjFromUniqName("Окно4.КлиентСервер1").Props.Senttext <> "" Then
             RunProj.GetObjFromUniqName("Окно4.Текст1").Props.Text = RunProj.GetObjFromUniqName("Окно4.Текст1").Props.Text & "ВЫ:" & RunProj.GetObjFromUniqName("Окно4.КлиентСервер1").Props.Senttext & "" & vbCrLf & ""
         End If
         Nado.Zavershit()

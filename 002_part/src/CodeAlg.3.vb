@@ -247,7 +247,7 @@ Partial Module CodeAlg
         Dim Nado As New PropertysSobyt(Окно10КлиентСервер10.MyObj, e, Nothing, "Отправился текст")
         ' An empty Senttext adds nothing. This keeps a send with no text from leaving a blank line
         ' in the log.
-        If returnBoolean(RunProj.GetObjFromUniqName("Окно1.КлиентСервер1").Props.Senttext <> "") Then
+        If RunProj.GetObjFromUniqName("Окно1.КлиентСервер1").Props.Senttext <> "" Then
             RunProj.GetObjFromUniqName("Окно1.Текст1").Props.Text = RunProj.GetObjFromUniqName("Окно1.Текст1").Props.Text & RunProj.GetObjFromUniqName("Окно1.КлиентСервер1").Props.Senttext & "" & vbCrLf & ""
         End If
         Nado.Zavershit()
@@ -294,7 +294,7 @@ Partial Module CodeAlg
         ' so the order between the two is free.
         RunProj.GetObjFromUniqName("Окно2.КлиентСервер1").Props.Textboxstring = RunProj.GetObjFromUniqName("Окно2.КлиентСервер1").Props.Nameinnetwork & ": "
 
-        If returnBoolean(RunProj.GetObjFromUniqName("Окно2.КлиентСервер1").Props.Senttext <> "") Then
+        If RunProj.GetObjFromUniqName("Окно2.КлиентСервер1").Props.Senttext <> "" Then
             ' Only this window marks its own lines with "ВЫ:". Window 1 logs sent text without a
             ' prefix.
             RunProj.GetObjFromUniqName("Окно2.Текст1").Props.Text = RunProj.GetObjFromUniqName("Окно2.Текст1").Props.Text & "ВЫ:" & RunProj.GetObjFromUniqName("Окно2.КлиентСервер1").Props.Senttext & "" & vbCrLf & ""

@@ -1038,7 +1038,7 @@ Dim propsysF As New PropertysSobyt(Окно10Браузер10.MyObj, e, Nothing,
 ' Cangoforward is compared case-insensitively against "Да" and "Нет" only. Any other value leaves
 ' the Forward item as it was. The item starts disabled in Initial, so this handler alone turns it
 ' on.
-If returnBoolean(UCase(RunProj.GetObjFromUniqName("Окно1.Браузер1").Props.Cangoforward) = UCase("Да")) Then RunProj.GetObjFromUniqName("Окно1.ИнструментВперед").Props.Enabled = "Да" Else If returnBoolean(UCase(RunProj.GetObjFromUniqName("Окно1.Браузер1").Props.Cangoforward) = UCase("Нет")) Then RunProj.GetObjFromUniqName("Окно1.ИнструментВперед").Props.Enabled = "Нет"
+If UCase(RunProj.GetObjFromUniqName("Окно1.Браузер1").Props.Cangoforward) = UCase("Да") Then RunProj.GetObjFromUniqName("Окно1.ИнструментВперед").Props.Enabled = "Да" Else If UCase(RunProj.GetObjFromUniqName("Окно1.Браузер1").Props.Cangoforward) = UCase("Нет") Then RunProj.GetObjFromUniqName("Окно1.ИнструментВперед").Props.Enabled = "Нет"
 
 propsysF.Zavershit() 'Завершаем
 End Sub 'Конец функции изменения возможности перехода "Вперед"
@@ -1050,7 +1050,7 @@ If RunProj.isINITIALIZATED Then Exit Sub 'Если инициализация, �
 Dim propsysF As New PropertysSobyt(Окно10Браузер10.MyObj, e, Nothing, "Назад можно изменилось") 'Проверяем, чтобы не было зацикливания, и устанавливаем переменные
 ' The same rule holds for Back. Only "Да" or "Нет" change the item, and the item starts disabled
 ' until the browser reports it can go back.
-If returnBoolean(UCase(RunProj.GetObjFromUniqName("Окно1.Браузер1").Props.Cangoback) = UCase("Да")) Then RunProj.GetObjFromUniqName("Окно1.ИнструментНазад").Props.Enabled = "Да" Else If returnBoolean(UCase(RunProj.GetObjFromUniqName("Окно1.Браузер1").Props.Cangoback) = UCase("Нет")) Then RunProj.GetObjFromUniqName("Окно1.ИнструментНазад").Props.Enabled = "Нет"
+If UCase(RunProj.GetObjFromUniqName("Окно1.Браузер1").Props.Cangoback) = UCase("Да") Then RunProj.GetObjFromUniqName("Окно1.ИнструментНазад").Props.Enabled = "Да" Else If UCase(RunProj.GetObjFromUniqName("Окно1.Браузер1").Props.Cangoback) = UCase("Нет") Then RunProj.GetObjFromUniqName("Окно1.ИнструментНазад").Props.Enabled = "Нет"
 
 propsysF.Zavershit() 'Завершаем
 End Sub 'Конец функции изменения возможности перехода "Назад"
@@ -1063,7 +1063,7 @@ Dim propsysF As New PropertysSobyt(Окно10Текст10.MyObj, e, Nothing, "Н
 ' Only the key whose name reads "enter" in any case triggers navigation. The Click handler is
 ' called directly with Nothing for its event arguments, so it must not rely on e. It builds its
 ' own PropertysSobyt while this handler's object is still open.
-If returnBoolean(UCase(propsysF.ParamyUp(MyZnak + "НАЖАТАЯ КЛАВИША")) = UCase("enter")) Then Окно10Кнопка10_Click(Окно10Кнопка10, Nothing)
+If UCase(propsysF.ParamyUp(MyZnak + "НАЖАТАЯ КЛАВИША")) = UCase("enter") Then Окно10Кнопка10_Click(Окно10Кнопка10, Nothing)
 
 propsysF.Zavershit() 'Завершаем
 End Sub 'Конец функции нажатия вниз на кнопку
