@@ -10,12 +10,6 @@ Public Class MyObject
     Public VBname As String
     Public MyForm As Forms
 
-    Public ReadOnly Property MyObj As MyObject
-        Get
-            Return Me
-        End Get
-    End Property
-
     Public ReadOnly Property Props As peremens.Props
         Get
             Return obj.Props
