@@ -23,15 +23,15 @@ Namespace MyTypes
         ''' <summary>Mono's Application.Exit asks every open window to close, the one whose closing
         ''' called it too: that inner request closes it without asking its handler again.</summary>
         Protected Overrides Sub OnFormClosing(e As FormClosingEventArgs)
-            If Closing Then Return
-            Closing = True
+            If InFormClosing Then Return
+            InFormClosing = True
             Try
                 MyBase.OnFormClosing(e)
             Finally
-                Closing = False
+                InFormClosing = False
             End Try
         End Sub
-        Private Shadows Closing As Boolean
+        Private InFormClosing As Boolean
 
         ''' <summary>The window's state: "Нормальный", "Свернутый" or "Развернутый".</summary>
         Public WriteOnly Property StatusTemp As String
@@ -95,6 +95,8 @@ Namespace MyTypes
         Inherits ToolStrip
         Public MyObj As TPanel
         Public ReadOnly Props As New Props(Me)
+        ''' <summary>Declared because the compiler can't choose between ToolStrip's two constructors
+        ''' that take no arguments.</summary>
         Public Sub New()
             MyBase.New()
         End Sub
