@@ -2,8 +2,8 @@ Imports System.Drawing.Printing
 
 Partial Module CodeAlg
     ''' <summary>
-    ''' CodeAlg is a partial module, so these fields share one scope with those in Окно_10.vb. Every
-    ''' name must be unique across both files.
+    ''' CodeAlg is a partial module, so these fields share one scope with those in
+    ''' CodeAlg.MainWindowObjects.vb. Every name must be unique across both files.
     ''' </summary>
     Public WithEvents Окно20Окно20 As New runF
 
