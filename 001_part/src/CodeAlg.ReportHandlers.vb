@@ -24,9 +24,7 @@ Public Structure MySplitStruct
     ''' </summary>
     Public Sub New(ByVal nennuzhnaya_peremennaya As Boolean, ByVal ParamArray texts() As String)
         texty = texts
-        Dim arraz(0) As Integer
-        arraz(0) = 0
-        indexy = arraz
+        indexy = {0}
     End Sub
     Public Sub New(ByVal splits() As String, ByVal texts() As String, ByVal indexs() As Integer)
         splity = splits
@@ -34,17 +32,10 @@ Public Structure MySplitStruct
         indexy = indexs
     End Sub
     Public Sub New(ByVal texts As String)
-        Dim rasdelityeli(0) As String
-        ' With Option Strict Off the Integer 0 is converted, so the only separator is the string
-        ' "0".
-        rasdelityeli(0) = 0
-        splity = rasdelityeli
-        Dim textikis(0) As String
-        textikis(0) = texts
-        texty = textikis
-        Dim arraz(0) As Integer
-        arraz(0) = 0
-        indexy = arraz
+        ' The only separator is the string "0".
+        splity = {"0"}
+        texty = {texts}
+        indexy = {0}
     End Sub
 End Structure
 
