@@ -231,42 +231,42 @@ Partial Module CodeAlg
         ' While RunProj.isINITIALIZATED is True, every event in this module is ignored and nothing
         ' is appended or reset.
         If RunProj.isINITIALIZATED Then Exit Sub
-        ' Nado is created before the handler body and Zavershit is called at its end. New steps
+        ' Sobyt is created before the handler body and Zavershit is called at its end. New steps
         ' belong between the two.
-        Dim Nado As New PropertysSobyt(Окно10КлиентСервер10.MyObj, e, Nothing, "Изменилось число клиентов")
+        Dim Sobyt As New PropertysSobyt(Окно10КлиентСервер10.MyObj, e, Nothing, "Изменилось число клиентов")
 
         ' The list is replaced wholesale with Clientsnames on every count change. The "Окно1.…"
         ' strings must match the unique names of the objects, or the lookup finds a different
         ' object.
         RunProj.GetObjFromUniqName("Окно1.Большой список1").Props.Items = RunProj.GetObjFromUniqName("Окно1.КлиентСервер1").Props.Clientsnames
 
-        Nado.Zavershit()
+        Sobyt.Zavershit()
     End Sub
     Sub Окно10КлиентСервер10_Sendtextcomplete(sender As Object, e As WinsockSendEventArgs) Handles Окно10КлиентСервер10.SendTextComplete
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim Nado As New PropertysSobyt(Окно10КлиентСервер10.MyObj, e, Nothing, "Отправился текст")
+        Dim Sobyt As New PropertysSobyt(Окно10КлиентСервер10.MyObj, e, Nothing, "Отправился текст")
         ' An empty Senttext adds nothing. This keeps a send with no text from leaving a blank line
         ' in the log.
         If RunProj.GetObjFromUniqName("Окно1.КлиентСервер1").Props.Senttext <> "" Then
             RunProj.GetObjFromUniqName("Окно1.Текст1").Props.Text = RunProj.GetObjFromUniqName("Окно1.Текст1").Props.Text & RunProj.GetObjFromUniqName("Окно1.КлиентСервер1").Props.Senttext & "" & vbCrLf & ""
         End If
-        Nado.Zavershit()
+        Sobyt.Zavershit()
     End Sub
     Sub Окно10КлиентСервер10_Sendfilecomplete(sender As Object, e As WinsockSendEventArgs) Handles Окно10КлиентСервер10.SendFileComplete
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim Nado As New PropertysSobyt(Окно10КлиентСервер10.MyObj, e, Nothing, "Отправился файл")
+        Dim Sobyt As New PropertysSobyt(Окно10КлиентСервер10.MyObj, e, Nothing, "Отправился файл")
 
         ' The empty strings add nothing, so each entry is the value followed by CRLF. A log of "a"
         ' + CRLF, followed by a Sentfile of "f.txt", becomes "a" + CRLF + "f.txt" + CRLF. There is
         ' no empty check here, unlike sent text.
         RunProj.GetObjFromUniqName("Окно1.Текст1").Props.Text = RunProj.GetObjFromUniqName("Окно1.Текст1").Props.Text & RunProj.GetObjFromUniqName("Окно1.КлиентСервер1").Props.Sentfile & "" & vbCrLf & ""
-        Nado.Zavershit()
+        Sobyt.Zavershit()
     End Sub
 #End Region
 #Region "ПОЛЕЗНОСТЬ"
     Sub Окно20КлиентСервер10_Countchanged(sender As Object, e As WinsockCollectionCountChangedEventArgs) Handles Окно20КлиентСервер10.CountChanged
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim Nado As New PropertysSobyt(Окно20КлиентСервер10.MyObj, e, Nothing, "Изменилось число клиентов")
+        Dim Sobyt As New PropertysSobyt(Окно20КлиентСервер10.MyObj, e, Nothing, "Изменилось число клиентов")
 
         RunProj.GetObjFromUniqName("Окно2.Большой список1").Props.Items = RunProj.GetObjFromUniqName("Окно2.КлиентСервер1").Props.Clientsnames
 
@@ -275,20 +275,20 @@ Partial Module CodeAlg
         ' send, and on connecting.
         RunProj.GetObjFromUniqName("Окно2.КлиентСервер1").Props.Textboxstring = RunProj.GetObjFromUniqName("Окно2.КлиентСервер1").Props.Nameinnetwork & ": "
 
-        Nado.Zavershit()
+        Sobyt.Zavershit()
     End Sub
 #End Region
 #Region "ПОЛЕЗНОСТЬ"
     Sub Окно20КлиентСервер10_Textreceived(sender As Object, e As EventArgs) Handles Окно20КлиентСервер10.TextReceived
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim Nado As New PropertysSobyt(Окно20КлиентСервер10.MyObj, e, Nothing, "Пришел текст")
+        Dim Sobyt As New PropertysSobyt(Окно20КлиентСервер10.MyObj, e, Nothing, "Пришел текст")
         ' Received text is appended the same way, one CRLF-terminated line per event.
         RunProj.GetObjFromUniqName("Окно2.Текст1").Props.Text = RunProj.GetObjFromUniqName("Окно2.Текст1").Props.Text & RunProj.GetObjFromUniqName("Окно2.КлиентСервер1").Props.Receivedtext & "" & vbCrLf & ""
-        Nado.Zavershit()
+        Sobyt.Zavershit()
     End Sub
     Sub Окно20КлиентСервер10_Sendtextcomplete(sender As Object, e As WinsockSendEventArgs) Handles Окно20КлиентСервер10.SendTextComplete
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim Nado As New PropertysSobyt(Окно20КлиентСервер10.MyObj, e, Nothing, "Отправился текст")
+        Dim Sobyt As New PropertysSobyt(Окно20КлиентСервер10.MyObj, e, Nothing, "Отправился текст")
 
         ' The prefix is restored before the log step. The log reads Senttext, not Textboxstring,
         ' so the order between the two is free.
@@ -299,25 +299,25 @@ Partial Module CodeAlg
             ' prefix.
             RunProj.GetObjFromUniqName("Окно2.Текст1").Props.Text = RunProj.GetObjFromUniqName("Окно2.Текст1").Props.Text & "ВЫ:" & RunProj.GetObjFromUniqName("Окно2.КлиентСервер1").Props.Senttext & "" & vbCrLf & ""
         End If
-        Nado.Zavershit()
+        Sobyt.Zavershit()
     End Sub
 #End Region
 #Region "ПОЛЕЗНОСТЬ"
     Sub Окно20КлиентСервер10_Connectedtoserver(sender As Object, e As WinsockConnectedEventArgs) Handles Окно20КлиентСервер10.ConnectedToServer
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim Nado As New PropertysSobyt(Окно20КлиентСервер10.MyObj, e, Nothing, "Присоединились к серверу")
+        Dim Sobyt As New PropertysSobyt(Окно20КлиентСервер10.MyObj, e, Nothing, "Присоединились к серверу")
         RunProj.GetObjFromUniqName("Окно2.КлиентСервер1").Props.Textboxstring = RunProj.GetObjFromUniqName("Окно2.КлиентСервер1").Props.Nameinnetwork & ": "
 
-        Nado.Zavershit()
+        Sobyt.Zavershit()
     End Sub
 #End Region
 #Region "ПОЛЕЗНОСТЬ"
     Sub Окно20КлиентСервер10_Sendfilecomplete(sender As Object, e As WinsockSendEventArgs) Handles Окно20КлиентСервер10.SendFileComplete
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim Nado As New PropertysSobyt(Окно20КлиентСервер10.MyObj, e, Nothing, "Отправился файл")
+        Dim Sobyt As New PropertysSobyt(Окно20КлиентСервер10.MyObj, e, Nothing, "Отправился файл")
 
         RunProj.GetObjFromUniqName("Окно2.Текст1").Props.Text = RunProj.GetObjFromUniqName("Окно2.Текст1").Props.Text & RunProj.GetObjFromUniqName("Окно2.КлиентСервер1").Props.Sentfile & "" & vbCrLf & ""
-        Nado.Zavershit()
+        Sobyt.Zavershit()
     End Sub
 #End Region
 End Module
