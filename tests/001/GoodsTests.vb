@@ -74,7 +74,7 @@ Public Class GoodsTests
     End Sub
 
     <Fact>
-    Public Sub Job1_Start_ShowsBothTables_WithTheirColumnWidths()
+    Public Sub Start_ShowsBothTables_WithTheirColumnWidths()
         Dim t1 = CodeAlg.Окно10Таблица10, t2 = CodeAlg.Окно10Таблица20
         Assert.True(UI.Get(Function() CodeAlg.Окно10Окно10.Visible AndAlso Not ProgressForm.Label1.Visible))
         Assert.True(Report2HiddenAtStart)
@@ -91,7 +91,7 @@ Public Class GoodsTests
     End Sub
 
     <Fact>
-    Public Sub Job2_AddingAProduct_ShowsAndStoresIt()
+    Public Sub AddingAProduct_ShowsAndStoresIt()
         UI.Run(Sub()
                    CodeAlg.Окно10ТекстКод0.Text = "21"
                    CodeAlg.Окно10ТекстНаименование0.Text = "Сапоги"
@@ -105,7 +105,7 @@ Public Class GoodsTests
     End Sub
 
     <Fact>
-    Public Sub Job3_AddingAStockRow_ShowsAndStoresIt()
+    Public Sub AddingAStockRow_ShowsAndStoresIt()
         UI.Run(Sub()
                    CodeAlg.Окно10ТекстКод20.Text = "22"
                    CodeAlg.Окно10ТекстМагазин0.Text = "Западный"
@@ -117,7 +117,7 @@ Public Class GoodsTests
     End Sub
 
     <Fact>
-    Public Sub Job4_EditingAndDeleting_AreStored_UnlessDeletingIsForbidden()
+    Public Sub EditingAndDeleting_AreStored_UnlessDeletingIsForbidden()
         Dim t1 = CodeAlg.Окно10Таблица10
         UI.Run(Sub() t1.Props.Rowsadd("23", "Правка", "", ""))
         Dim last = UI.Get(Function() t1.Rows.Count - 1)
@@ -139,7 +139,7 @@ Public Class GoodsTests
     End Sub
 
     <Fact>
-    Public Sub Job5_CheckBoxes_SetReadOnly_Resizing_AndSelecting()
+    Public Sub CheckBoxes_SetReadOnly_Resizing_AndSelecting()
         Dim t1 = CodeAlg.Окно10Таблица10, t2 = CodeAlg.Окно10Таблица20
         Click(CodeAlg.Окно10ГалочкаИзменений0)
         Assert.True(UI.Get(Function() t1.ReadOnly))
@@ -156,7 +156,7 @@ Public Class GoodsTests
     End Sub
 
     <Fact>
-    Public Sub Job6_ContextMenu_ActsOnTheTableThatHadTheFocus_FromTheStart_OnTheSelectionARightClickKeeps()
+    Public Sub ContextMenu_ActsOnTheTableThatHadTheFocus_FromTheStart_OnTheSelectionARightClickKeeps()
         Dim t1 = CodeAlg.Окно10Таблица10, t2 = CodeAlg.Окно10Таблица20
         Assert.Equal("Таблица2", MenuOwnerAtStart) ' the table that has the focus as Окно1 opens
         UI.Run(Sub()
@@ -184,7 +184,7 @@ Public Class GoodsTests
     End Sub
 
     <Fact>
-    Public Sub Job7_ResizingTheWindow_ResizesTheTablesAndTheirMiddleColumn()
+    Public Sub ResizingTheWindow_ResizesTheTablesAndTheirMiddleColumn()
         Dim t1 = CodeAlg.Окно10Таблица10, t2 = CodeAlg.Окно10Таблица20, before = t1.Width
         UI.Run(Sub() CodeAlg.Окно10Окно10.Props.Width = CodeAlg.Окно10Окно10.Props.Width + 200)
         Assert.True(UI.Get(Function() t1.Width > before AndAlso t1.Columns(1).Width = t1.Width - 205 AndAlso t2.Columns(1).Width = t2.Width - 180))
@@ -192,7 +192,7 @@ Public Class GoodsTests
     End Sub
 
     <Fact>
-    Public Sub Job8_Reports_ShowTheirQuerysRows_InОкно2()
+    Public Sub Reports_ShowTheirQuerysRows_InОкно2()
         Dim expected = {"Валенки Шапка Куртка", "Валенки вязаные носки Варежки", "Куртка Варежки Валенки", "18",
             "Северный Северный Центральный Центральный Южный Южный", "Валенки Варежки Шапка вязаные носки"}
         Dim report = CodeAlg.Окно20ТаблицаОтчета0
@@ -224,7 +224,7 @@ Public Class GoodsTests
     End Sub
 
     <Fact>
-    Public Sub Job9_PreviewAndPrint_TheReportsCaptionAndTable()
+    Public Sub PreviewAndPrint_TheReportsCaptionAndTable()
         UI.Run(Sub()
                    CodeAlg.Окно10СписокОтчетов0.SelectedIndex = 0
                    CodeAlg.Окно10КнопкаОтчетов0.PerformClick()
@@ -246,7 +246,7 @@ Public Class GoodsTests
     End Sub
 
     <Fact>
-    Public Sub Job10_ClosingОкно2_HidesIt_AndTextFieldsTakeWhatTheyAllow()
+    Public Sub ClosingОкно2_HidesIt_AndTextFieldsTakeWhatTheyAllow()
         UI.Run(Sub()
                    CodeAlg.Окно20Окно20.Show()
                    CodeAlg.Окно20Окно20.Close()
